@@ -10,7 +10,7 @@ Module app
     Public Sub Main()
         System.Windows.Forms.Application.EnableVisualStyles()
         System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(False)
-        SetProcessDpiAwareness(DpiAwareness.PerMonitorAware)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetProcessDpiAwareness(DpiAwareness.PerMonitorAware)
         System.Windows.Forms.Application.Run(New fSplash())
 
     End Sub
