@@ -60,7 +60,7 @@ Module Ambiente
     End Sub
 
     ' Raises the event through the method that raises it, so that the program's handlers run.
-    Private Sub Dispara(varObjeto As Object, varMetodo As String, varArgs As EventArgs)
+    Public Sub Dispara(varObjeto As Object, varMetodo As String, varArgs As EventArgs)
         varObjeto.GetType().GetMethod(varMetodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(varObjeto, {varArgs})
     End Sub
 End Module

@@ -54,4 +54,23 @@ Public Class JanelasTests
             Assert.False(varForm.Visible)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PN_BtnFA_TrocaAsCoresSobOPonteiroEMarcado()
+        Using varBotao As New IxsaNo.PN_BtnFA With {.IconColor = Color.White, .BackColor = Color.Blue, .PN_IconColorHover = Color.Gold,
+                                                   .PN_IsCheck = True, .PN_ColorChecked = Color.Red, .PN_ColorCheckedHover = Color.Green}
+            Dispara(varBotao, "OnMouseEnter", EventArgs.Empty)
+            Assert.Equal(Color.Gold, varBotao.IconColor)
+            Dispara(varBotao, "OnClick", EventArgs.Empty)
+            Assert.True(varBotao.PN_Checked)
+            Assert.Equal(Color.Green, varBotao.BackColor)
+
+            Dispara(varBotao, "OnMouseLeave", EventArgs.Empty)
+            Assert.Equal(Color.White, varBotao.IconColor)
+            Assert.Equal(Color.Red, varBotao.BackColor)
+            Dispara(varBotao, "OnClick", EventArgs.Empty)
+            Assert.False(varBotao.PN_Checked)
+            Assert.Equal(Color.Blue, varBotao.BackColor)
+        End Using
+    End Sub
 End Class
