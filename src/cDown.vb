@@ -105,10 +105,6 @@ Public Class cDown
         varBaixando = True                      ' Avisa que está baixando
         varStatusDown = "Baixando arquivo " & varArquivo & " ... " & e.ProgressPercentage & "%"
 
-        If e.ProgressPercentage = 100 Then
-            varDownCompleto = True
-        End If
-
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
