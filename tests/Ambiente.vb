@@ -66,9 +66,20 @@ Module Ambiente
 End Module
 
 ''' <summary>
+''' Each test runs the program's windows as its Main leaves them: on Mono, with no synchronization
+''' context on their thread.
+''' </summary>
+Public MustInherit Class ComoOPrograma
+    Public Sub New()
+        WindowsFormsSynchronizationContext.AutoInstall = (Environment.OSVersion.Platform = PlatformID.Win32NT)
+    End Sub
+End Class
+
+''' <summary>
 ''' Tests that need the stand-in services: each runs with them started on an empty data folder.
 ''' </summary>
 Public MustInherit Class ComServicos
+    Inherits ComoOPrograma
     Implements IDisposable
 
     Protected ReadOnly varDados As String = NovaPasta()

@@ -1,6 +1,7 @@
 Imports Microsoft.Win32
 
 Public Class JanelasTests
+    Inherits ComoOPrograma
 
     ' The stand-in services are not running here: the splash's update check can't reach them.
     <Fact>
@@ -20,7 +21,7 @@ Public Class JanelasTests
             Assert.True(varPrincipal.Visible)
             Assert.Equal("1.0.04", IxsaNo.vgVersaoBuild)
             Assert.Equal("1.0.04", varPrincipal.lblVersaoBuild.Text)
-            Assert.Equal("IxsaNo", IxsaNo.vgVersaoNome)
+            Assert.Equal(Application.ProductName, IxsaNo.vgVersaoNome)
             Using varRun As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
                 Assert.Equal("""" & Application.ExecutablePath & """", varRun.GetValue(IxsaNo.vgVersaoNome))
             End Using
