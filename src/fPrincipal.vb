@@ -64,6 +64,7 @@ Public Class fPrincipal
         Me.ShowInTaskbar = True
         Me.Visible = True
         Me.WindowState = FormWindowState.Normal
+        Me.Activate()
     End Sub
 
     Private Sub pnlBody_Paint(sender As Object, e As PaintEventArgs) Handles pnlBody.Paint
@@ -289,6 +290,7 @@ Public Class fPrincipal
     Private Sub btnEncerrar_Click(sender As Object, e As EventArgs) Handles btnEncerrar.Click
         ' End stops the process right after Exit, even if other forms or loops would keep it
         ' running.
+        NotifyIcon1.Visible = False
         Application.Exit()
         End
 
