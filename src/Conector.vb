@@ -196,7 +196,7 @@ Public Class Conector
 
                     Retorno_Situacao_Codigo = Mid$(_WS_TXT, InStr(_WS_TXT, "CStat=") + 6, 3)
                     Retorno_Situacao_Mensagem = Mid$(_WS_TXT, InStr(_WS_TXT, "XMotivo=") + 8, 999)
-                    Retorno_Situacao_Mensagem = Mid$(Retorno_Situacao_Mensagem, 1, InStr(Retorno_Situacao_Mensagem, "=") - 1)
+                    If InStr(Retorno_Situacao_Mensagem, "=") <> 0 Then Retorno_Situacao_Mensagem = Mid$(Retorno_Situacao_Mensagem, 1, InStr(Retorno_Situacao_Mensagem, "=") - 1)
 
                 End If
 
@@ -205,9 +205,9 @@ Public Class Conector
                     Retorno_WS_Codigo = 403
                     Retorno_WS_Mensagem = "Falha na comunicação ws fazenda."
 
+                Else
+                    Retorno_WS_Codigo = "01"
                 End If
-
-                Retorno_WS_Codigo = "01"
 
                 SetProximoWS()
                 Return False
@@ -404,7 +404,7 @@ Public Class Conector
                 Dim _serie As String = cFormat.Digito3(Get_InnerText(Me.Retorno_DocumentoXML.ToString, "<serie>"))
                 Dim _emit As String = Date.Now
                 Try
-                    _emit = Mid$(Get_InnerText(Me.Retorno_DocumentoXML.ToString, "<dhEmi>"), 1, 10)
+                    _emit = CDate(Mid$(Get_InnerText(Me.Retorno_DocumentoXML.ToString, "<dhEmi>"), 1, 10))
                 Catch ex As Exception
                     _emit = Date.Now
                 End Try
@@ -529,6 +529,7 @@ Public Class NFe_Chave
     Public Sub New(varChave As String)
 
         If Somente_Numero(varChave, "").Length <> 44 Then Exit Sub
+        varChave = Somente_Numero(varChave, "")
 
         CNPJ = Format_CPFCNPJ(varChave.ToString.Substring(6, 14), False)
         CNPJNum = varChave.ToString.Substring(6, 14)

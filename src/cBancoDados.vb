@@ -34,12 +34,14 @@ Public Class cBancoDados
                 If vBancoDados = varConfigINI Then
                     Return True
                 End If
+                vADOComLoc.Close()
             Else
 
                 vADOComLoc.Close()
             End If
         End If
 
+        vBancoDados = varConfigINI
         Dim vStrConn As String
 
         ' ======================================================================
@@ -222,7 +224,7 @@ Public Class cBancoDados
     Public Function GetRowID() As Integer
         If Not IsNothing(vRow) Then
             If vIDNew Then
-                Dim vSql As String = "Select max(id) as MaxID from " + vRow.Table.TableName
+                Dim vSql As String = "Select LAST_INSERT_ID() as MaxID"
                 Dim vAd As MySqlDataAdapter = New MySqlDataAdapter(vSql, vADOComLoc)
 
                 Dim vDataSet As DataTable = New DataTable()
@@ -266,6 +268,7 @@ Public Class cBancoDados
     End Function
 
     Public Sub Dispose()
+        If Not vADOComLoc Is Nothing Then vADOComLoc.Close()
         Me.Finalize()
         GC.SuppressFinalize(Me)
     End Sub

@@ -18,26 +18,26 @@ Public Class cDown
         varArquivo = varArquivoDestino
         ' Estrai o nome do arquivo 
         While InStr(varArquivo, "\") <> 0
-            varArquivo = Mid(varArquivo, InStr(varArquivo, "\") + 1, 100)
+            varArquivo = Mid(varArquivo, InStr(varArquivo, "\") + 1)
         End While
 
         ' ===============================================================================================
         ' Faz o download do arquivo 
         ' ===============================================================================================
         httpClient = New WebClient()
-        AddHandler httpClient.DownloadFileCompleted, Sub()
-                                                         Downloaded()
+        AddHandler httpClient.DownloadFileCompleted, Sub(sender, e)
+                                                         Downloaded(e)
                                                      End Sub
         varDownCompleto = False
         MKDirSub(Left(varArquivoDestino, varArquivoDestino.Length - varArquivo.Length))
         httpClient.DownloadFileAsync(New Uri(varArquivoDown), varArquivoDestino)
 
 
-        Dim vTempo As DateTime = TimeOfDay
+        Dim vTempo As DateTime = Now
         While True
             ' Aguarda inicio do DownLoad
             If Not varBaixando Then
-                varStatusDown = "Sem conexão ... " & DateDiff(DateInterval.Second, vTempo, TimeOfDay)
+                varStatusDown = "Sem conexão ... " & DateDiff(DateInterval.Second, vTempo, Now)
                 System.Windows.Forms.Application.DoEvents()
             End If
             ' Se não houver transferencia de bytes por mais 10 segundos considera timeout 
@@ -45,12 +45,12 @@ Public Class cDown
             If varDownCompleto Then
                 Exit While
             End If
-            If DateDiff(DateInterval.Second, vTempo, TimeOfDay) > 10 Then
+            If DateDiff(DateInterval.Second, vTempo, Now) > 10 Then
                 If Not varBaixando Then
                     Exit While                      ' Ninguem esta baixando
                 Else
                     varBaixando = False
-                    vTempo = TimeOfDay          ' Reinicia ciclo de Timeout, fazendo novo ciclo
+                    vTempo = Now          ' Reinicia ciclo de Timeout, fazendo novo ciclo
                 End If
             End If
 
@@ -109,8 +109,9 @@ Public Class cDown
 
     End Sub
 
-    Private Sub Downloaded()
-        varDownCompleto = True
+    Private Sub Downloaded(e As System.ComponentModel.AsyncCompletedEventArgs)
+        ' A failed or cancelled download also ends here: it is left to the timeout and deleted.
+        varDownCompleto = IsNothing(e.Error) And Not e.Cancelled
 
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -120,7 +121,7 @@ Public Class cDown
 
     End Sub
 
-    Public Sub UploadFile(_FileName As String, _UploadPath As String, _FTPUser As String, _FTPPass As String)
+    Public Function UploadFile(_FileName As String, _UploadPath As String, _FTPUser As String, _FTPPass As String) As Boolean
 
         Dim _FileInfo As New System.IO.FileInfo(_FileName)
         ' Create FtpWebRequest object from the Uri provided
@@ -173,12 +174,15 @@ Public Class cDown
 
             ' Success
         Catch _Exception As Exception
-            ' Error
+            ' Error: the request and its streams are closed, and the caller is told
+            _FileStream.Close()
+            _FtpWebRequest.Abort()
             MessageBox.Show(_Exception.Message, "Upload Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
 
+            Return False
         End Try
 
-
-    End Sub
+        Return True
+    End Function
 
 End Class

@@ -72,6 +72,7 @@ Public Class fPrincipal
         ' Width - 1 and Height - 1 keep the right and bottom border lines inside the panel.
         Dim Retangulo As Rectangle = New Rectangle(0, 0, sender.Width - 1, sender.Height - 1)
         e.Graphics.DrawRectangle(Caneta, Retangulo)
+        Caneta.Dispose()
 
     End Sub
 
@@ -205,7 +206,7 @@ Public Class fPrincipal
                 ' The next cutoff is one hour before the newest write time seen. For example, a
                 ' file written at 14:30 sets it to 13:30, so files from that last hour are looked
                 ' at again on the next scan.
-                If IO.File.GetLastWriteTime(Fil.FullName) > varDateLast Then
+                If IO.File.GetLastWriteTime(Fil.FullName).AddHours(-1) > varDateLast Then
                     varDateLast = IO.File.GetLastWriteTime(Fil.FullName).AddHours(-1)
                 End If
 
@@ -257,6 +258,7 @@ Public Class fPrincipal
                 End If
             End If
         Next
+        wsro.Close()
 
         Dim varLDir() As String = Directory.GetDirectories(varPath)
         For Each Dir As String In varLDir

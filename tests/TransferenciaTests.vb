@@ -45,10 +45,25 @@ Public Class TransferenciaTests
     End Sub
 
     <Fact>
-    Public Sub Web_Down_DeArquivoQueFaltaDaFalseSemDeixarArquivo()
+    Public Sub Web_Down_QueFalhaDaFalseSemDeixarArquivo()
         Dim varDestino As String = NovaPasta() & "\falta.exe"
         Assert.False(New cDown().Web_Down(Endereco() & "falta.exe", varDestino))
         Assert.False(File.Exists(varDestino))
+
+        ' A connection that drops partway through the file: the part received is not kept.
+        Dim varServidor As New TcpListener(IPAddress.Loopback, 0)
+        varServidor.Start()
+        Dim varResposta As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Transfer-Encoding: chunked" & vbCrLf & vbCrLf & "a" & vbCrLf & "0123456789" & vbCrLf)
+        varServidor.BeginAcceptTcpClient(Sub(varPedido)
+                                             Using varConexao As TcpClient = varServidor.EndAcceptTcpClient(varPedido)
+                                                 varConexao.GetStream().Read(New Byte(4095) {}, 0, 4096)
+                                                 varConexao.GetStream().Write(varResposta, 0, varResposta.Length)
+                                             End Using
+                                         End Sub, Nothing)
+        varDestino = NovaPasta() & "\cortado.exe"
+        Assert.False(New cDown().Web_Down("http://127.0.0.1:" & DirectCast(varServidor.LocalEndpoint, IPEndPoint).Port & "/cortado.exe", varDestino))
+        Assert.False(File.Exists(varDestino))
+        varServidor.Stop()
     End Sub
 
     <Fact>

@@ -21,8 +21,13 @@ Public Class VarreduraTests
         Dim varNovo As String = Path.Combine(Directory.CreateDirectory(Path.Combine(varPasta, "sub")).FullName, "novo.xml")
         File.WriteAllText(varAntigo, NFe(Chave1, "11222333000181", "Emitente A"))
         File.WriteAllText(varNovo, NFe(Chave2, "11444777000161", "Emitente B"))
-        File.SetLastWriteTime(varAntigo, Date.Now.AddHours(-5))
+        ' Scanned after the newest file and written less than an hour before it.
+        Dim varChave3 As String = "35261211222333000181550010000000021123456785"
+        Dim varMeio As String = Path.Combine(Directory.CreateDirectory(Path.Combine(varPasta, "sub", "mais")).FullName, "meio.xml")
+        File.WriteAllText(varMeio, NFe(varChave3, "11222333000181", "Emitente A"))
+        File.SetLastWriteTime(varAntigo, Date.Now.AddHours(-2.2))
         File.SetLastWriteTime(varNovo, Date.Now.AddHours(-1))
+        File.SetLastWriteTime(varMeio, Date.Now.AddHours(-1.5))
         GravaINI("Path=" & varPasta)
         Dim varLinhasAntes As Integer = LinhasDoLog().Length
 
@@ -33,15 +38,17 @@ Public Class VarreduraTests
             Dim varNovas As String() = LinhasDoLog().Skip(varLinhasAntes).ToArray()
             Assert.Contains(varNovas, Function(l) l.EndsWith(" - ...antigo.xml"))
             Assert.Contains(varNovas, Function(l) l.EndsWith(" - ...novo.xml"))
-            Assert.EndsWith(" - ...novo.xml", varForm.txtLog.Text.TrimEnd())
+            Assert.EndsWith(" - ...meio.xml", varForm.txtLog.Text.TrimEnd())
             Assert.Equal("00.000.000/0000-00", varForm.varCNPJ)
 
-            ' The next cutoff is an hour before the newest file: that one is sent again.
-            File.Delete(Path.Combine(varDados, Chave1 & ".xml"))
-            File.Delete(Path.Combine(varDados, Chave2 & ".xml"))
+            ' The next cutoff is an hour before the newest file: the files of that hour are sent again.
+            For Each varEnviado As String In Directory.GetFiles(varDados, "*.xml")
+                File.Delete(varEnviado)
+            Next
             Tick(varForm.Timer1)
             Assert.False(Recebido(Chave1))
             Assert.True(Recebido(Chave2))
+            Assert.True(Recebido(varChave3))
         End Using
     End Sub
 
