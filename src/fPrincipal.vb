@@ -92,7 +92,7 @@ Public Class fPrincipal
         Dim varRND As Long
         ' Discards between 1 and 1000 draws, depending on the current millisecond, before
         ' returning a value in [varINI, varFIM).
-        Dim varMill As Integer = Format(Date.Now.Millisecond, "000")
+        Dim varMill As Integer = Date.Now.Millisecond
         Dim varRandom As Random
 
         varRandom = New Random
