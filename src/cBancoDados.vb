@@ -204,7 +204,7 @@ Public Class cBancoDados
     '===============================================================================
     Public Function UpdateRow() As Boolean
         Try
-            Dim vCmdbuildUpdate As MySqlCommand = vBuilder.GetUpdateCommand()
+            vBuilder.GetUpdateCommand()
 
             vAdapter.Update(vDataSet)
 
